@@ -2,7 +2,7 @@ Imports capadatos.samm_datos
 Imports System.IO.File
 
 Partial Class controles_general_enviarmail
-    Inherits samm_componentes.Componente
+    Inherits samm_logica.Componente
 
 
     Protected Sub bum_contactos_seleccionar(ByVal sender As Object, ByVal e As System.EventArgs) Handles bum_contactos.seleccionar

@@ -292,6 +292,11 @@ Partial Public Class forms_equ_hojavida
     Protected WithEvents grd_archivos As Global.System.Web.UI.WebControls.GridView
 
     '''<summary>
+    '''Control popupinterno.
+    '''</summary>
+    Protected WithEvents popupinterno As Global.System.Web.UI.WebControls.Panel
+
+    '''<summary>
     '''Obtiene el objeto Profile fuertemente tipado.
     '''</summary>
     Protected ReadOnly Property Profile() As Global.System.Web.Profile.DefaultProfile
@@ -364,7 +369,7 @@ Partial Public Class forms_equ_hojavida
     ''' Script registration happens during Init so the includes are in place before the
     ''' ScriptManager renders the page.
     ''' </summary>
-    Protected Sub Page_Init1(ByVal sender As Object, ByVal e As System.EventArgs)
+    Protected Sub Page_Init1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
         If Not IsPostBack Then
             ' These includes are registered only on the first request, never on postbacks. The
             ' paths are relative to the page's folder, so from servicio/forms/equ/ the "../../js/"

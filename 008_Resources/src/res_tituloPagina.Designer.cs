@@ -1,5 +1,4 @@
 namespace Resources {
-    using System.Globalization;
     using System.Resources;
 
     /// <summary>
@@ -8,8 +7,6 @@ namespace Resources {
     public class res_tituloPagina {
 
         private static ResourceManager resourceMan;
-
-        private static CultureInfo resourceCulture;
 
         internal static ResourceManager ResourceManager {
             get {
@@ -22,7 +19,7 @@ namespace Resources {
 
         public static string forms_general_enviarmail {
             get {
-                return ResourceManager.GetString("forms_general_enviarmail", resourceCulture);
+                return ResourceManager.GetString("forms_general_enviarmail");
             }
         }
     }

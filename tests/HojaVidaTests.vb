@@ -1,0 +1,22 @@
+Imports System.Text.RegularExpressions
+Imports Xunit
+
+<Collection("sitio")>
+Public Class HojaVidaTests
+    Private ReadOnly a_sit As Sitio
+
+    Public Sub New(ByVal p_sit As Sitio)
+        a_sit = p_sit
+    End Sub
+
+    <Fact>
+    Public Sub ScriptsSoloEnLaPrimeraPeticion()
+        Dim l_nav As Navegador = a_sit.f_nav_entrar(2)
+        l_nav.f_str_abrir("007_sammweb/src/forms_equ_hojavida.aspx")
+        Dim l_str_version As String = samm_logica.Aplicacion.f_str_version()
+        Assert.Equal({"Equipo/Equipo", "interfaz/arbol", "reporte/reporte", "slider/controlslider", "Interfaz/grilla"},
+                     (From m In Regex.Matches(l_nav.Html, "src=""../../js/([^""]*)\.js\?" & Regex.Escape(l_str_version) & """").Cast(Of Match)() Select m.Groups(1).Value).ToArray())
+        l_nav.f_str_enviar()
+        Assert.DoesNotContain("../../js/", l_nav.Html)
+    End Sub
+End Class

@@ -4,7 +4,6 @@ Imports Xunit
 
 <Collection("sitio")>
 Public Class ControlesTests
-    Private Const c_str_host As String = "002_part/src/componente.aspx?c=~/"
     Private ReadOnly a_sit As Sitio
 
     Public Sub New(ByVal p_sit As Sitio)
@@ -14,7 +13,7 @@ Public Class ControlesTests
     <Fact>
     Public Sub PanelDeErrorRecargaYReingresaALaMismaUrl()
         Dim l_nav As Navegador = a_sit.f_nav_entrar(2)
-        l_nav.f_str_abrir(c_str_host & "005_sammcontroles/src/error.ascx&a=1")
+        l_nav.f_str_abrir(Sitio.Host & "005_sammcontroles/src/error.ascx&a=1")
         Dim l_str_url As String = "/002_part/src/componente.aspx?c=~/005_sammcontroles/src/error.ascx&amp;a=1"
         Assert.Contains("href=""" & l_str_url & """>Recargar", l_nav.Html)
         Assert.Contains("href=""../../forms/publica/logout.aspx?url=" & l_str_url & """>Reingresar", l_nav.Html)
@@ -23,7 +22,7 @@ Public Class ControlesTests
     <Fact>
     Public Sub EnviarCorreoAContactosElegidos()
         Dim l_nav As Navegador = a_sit.f_nav_entrar(2)
-        l_nav.f_str_abrir(c_str_host & "006_sammcontroles/src/enviarmail.ascx&s=Visita&t=1")
+        l_nav.f_str_abrir(Sitio.Host & "006_sammcontroles/src/enviarmail.ascx&s=Visita&t=1")
         Assert.Contains(">Enviar correo<", l_nav.Html)
         Assert.Contains("value=""Visita"" name=""" & l_nav.f_str_nombre("txtAsunto"), l_nav.Html)
         Assert.Contains("value=""beto@samm.test"" name=""" & l_nav.f_str_nombre("txtCC"), l_nav.Html)

@@ -14,6 +14,7 @@ Public Class Sitio
 
     Public Shared ReadOnly Raiz As String = f_str_raiz()
     Public ReadOnly Url As String = "http://127.0.0.1:" & If(Environment.GetEnvironmentVariable("SAMM_PORT"), "8080") & "/"
+    Public Const Host As String = "002_part/src/componente.aspx?c=~/"
     Public ReadOnly Buzon As String = Path.Combine(Path.GetTempPath(), "samm-correo-" & Guid.NewGuid().ToString("N"))
     Private ReadOnly a_prc_smtp As Process
 
@@ -81,7 +82,9 @@ Public Class Navegador
         For Each l_mt As Match In Regex.Matches(Html, "<input[^>]*>")
             Dim l_str_tipo As String = f_str_atributo(l_mt.Value, "type")
             If l_str_tipo = "hidden" OrElse l_str_tipo = "text" OrElse l_mt.Value.Contains("checked") Then
-                l_dic(f_str_atributo(l_mt.Value, "name")) = f_str_atributo(l_mt.Value, "value")
+                ' A ticked box with no value attribute posts "on", as a browser's does.
+                Dim l_str_valor As String = f_str_atributo(l_mt.Value, "value")
+                l_dic(f_str_atributo(l_mt.Value, "name")) = If(l_str_valor = "" AndAlso l_str_tipo = "checkbox", "on", l_str_valor)
             End If
         Next
         For Each l_str As String In p_str_campos

@@ -1,5 +1,4 @@
 Imports System.IO
-Imports System.Net.Mail
 Imports Xunit
 
 <Collection("sitio")>

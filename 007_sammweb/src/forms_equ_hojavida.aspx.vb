@@ -370,22 +370,20 @@ Partial Public Class forms_equ_hojavida
     ''' ScriptManager renders the page.
     ''' </summary>
     Protected Sub Page_Init1(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Init
-        If Not IsPostBack Then
-            ' These includes are registered only on the first request, never on postbacks. The
-            ' paths are relative to the page's folder, so from servicio/forms/equ/ the "../../js/"
-            ' prefix resolves to servicio/js/. Appending Aplicacion.f_str_version as a query
-            ' string gives each release a different URL, so browsers fetch the new script rather
-            ' than a cached copy. Each include has its own key under GetType(Page), so registering
-            ' the same key and type again produces only one script tag.
-            ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "Equipo", "../../js/Equipo/Equipo.js?" & Aplicacion.f_str_version)
-            ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "arbol", "../../js/interfaz/arbol.js?" & Aplicacion.f_str_version)
-            ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "reporte", "../../js/reporte/reporte.js?" & Aplicacion.f_str_version)
-            ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "controlslider", "../../js/slider/controlslider.js?" & Aplicacion.f_str_version)
-            ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "grilla_", "../../js/Interfaz/grilla.js?" & Aplicacion.f_str_version)
-        End If
-        ' This assignment sits outside the IsPostBack check, so it runs on every request,
-        ' postbacks included. Moving it inside the check would leave popup set only on the first
-        ' load.
+        ' These includes are registered on every request, postbacks included, because script
+        ' registrations are not kept across requests. The paths are relative to the page's
+        ' folder, so from servicio/forms/equ/ the "../../js/" prefix resolves to servicio/js/.
+        ' Appending Aplicacion.f_str_version as a query string gives each release a different URL,
+        ' so browsers fetch the new script rather than a cached copy. Each include has its own key
+        ' under GetType(Page), so registering the same key and type again produces only one script
+        ' tag.
+        ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "Equipo", "../../js/Equipo/Equipo.js?" & Aplicacion.f_str_version)
+        ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "arbol", "../../js/interfaz/arbol.js?" & Aplicacion.f_str_version)
+        ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "reporte", "../../js/reporte/reporte.js?" & Aplicacion.f_str_version)
+        ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "controlslider", "../../js/slider/controlslider.js?" & Aplicacion.f_str_version)
+        ScriptManager.RegisterClientScriptInclude(Page, GetType(Page), "grilla_", "../../js/Interfaz/grilla.js?" & Aplicacion.f_str_version)
+        ' This assignment, like the includes, runs on every request, postbacks included. Moving
+        ' it inside an IsPostBack check would leave popup set only on the first load.
         popup = popupinterno
     End Sub
 End Class

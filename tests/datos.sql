@@ -5,7 +5,7 @@ insert into _columnas values ('doc_documento.ot', 'id_equipo', 1), ('doc_documen
     ('doc_documento.cotizacion', 'valor', 1), ('doc_documento', 'fecha', 1), ('doc_documento.solicitud', 'id_tercero_cliente', 1);
 insert into seg_perfil values (1, 'Coordinador', 0, 0, 1), (2, 'Técnico', 0, 0, 0), (3, 'Cliente', 0, 1, 0);
 insert into seg_cargo values (1, 'Jefe de servicio'), (2, 'Técnico de campo');
-insert into seg_usuario values (1, 'Ana Coordinadora', 'ana@samm.test', 1, 1, 1, 1),
+insert into seg_usuario values (1, 'Ana Coordinadora', 'ana-maria@samm.test', 1, 1, 1, 1),
     (2, 'Beto Técnico', 'beto@samm.test', 2, 2, 1, 1), (3, 'Caro Técnica', 'caro@samm.test', 2, 2, 2, 1),
     (4, 'Dora Cliente', 'dora@samm.test', 3, 2, 1, 1);
 insert into ter_tercero values (1, 'Cliente Uno', 'Calle 1'), (2, 'Cliente Dos', 'Calle 2');

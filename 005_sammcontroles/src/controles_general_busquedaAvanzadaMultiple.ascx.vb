@@ -41,13 +41,6 @@ Partial Public Class controles_general_busquedaAvanzadaMultiple
         End Get
     End Property
 
-    ''' <summary>The ticked values joined by "-".</summary>
-    Public ReadOnly Property TextoSeleccionadoBocadillo As String
-        Get
-            Return String.Join("-", f_lst_seleccionados())
-        End Get
-    End Property
-
     Private Function f_lst_seleccionados() As List(Of String)
         Dim l_lst As New List(Of String)
         For Each l_itm As ListItem In chl_resultados.Items

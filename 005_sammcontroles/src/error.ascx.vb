@@ -19,8 +19,8 @@ Partial Public Class controles_general_error
     Protected Sub Page_Init(sender As Object, e As System.EventArgs) Handles Me.Init
         ' RawUrl keeps the query string, so reloading repeats the same request.
         hprRecargar.NavigateUrl = Request.RawUrl
-        ' The current path and query go in url so the logout page can return the user here
-        ' after signing in.
-        hprReingresar.NavigateUrl = "../../forms/publica/logout.aspx?url=" & Request.RawUrl
+        ' The current path and query go in url, encoded so that their own "&" stay in it, so the
+        ' logout page can return the user here after signing in.
+        hprReingresar.NavigateUrl = "../../forms/publica/logout.aspx?url=" & Server.UrlEncode(Request.RawUrl)
     End Sub
 End Class

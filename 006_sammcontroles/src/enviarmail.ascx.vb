@@ -26,14 +26,13 @@ Partial Class controles_general_enviarmail
             If txtCC.Text <> "" Then
                 txtCC.Text &= ","
             End If
-            ' User selections arrive separated by "-" instead, so a different separator is
-            ' replaced.
-            txtCC.Text &= bum_usuarios.TextoSeleccionadoBocadillo.Replace("-", ",")
+            ' User selections arrive separated by "|" as well, since an address may hold a "-".
+            txtCC.Text &= bum_usuarios.TextoSeleccionado.Replace("|", ",")
         Else
             If txtPara.Text <> "" Then
                 txtPara.Text &= ","
             End If
-            txtPara.Text &= bum_usuarios.TextoSeleccionadoBocadillo.Replace("-", ",")
+            txtPara.Text &= bum_usuarios.TextoSeleccionado.Replace("|", ",")
         End If
     End Sub
 
@@ -76,6 +75,8 @@ Partial Class controles_general_enviarmail
     End Sub
 
     Protected Sub btiAceptar_Click(ByVal sender As Object, ByVal e As System.Web.UI.ImageClickEventArgs) Handles btiAceptar.Click
+        ' Para is required (RequiredFieldValidator2); without it nothing is sent.
+        If Not Page.IsValid Then Exit Sub
         Dim mensaje As New Net.Mail.MailMessage
         ' MailMessage accepts a comma-separated address list here, which is why every selection is
         ' joined with commas.

@@ -37,17 +37,17 @@ Partial Public Class mob_app_sols
             Else
                 Dim l_dtt_sols As System.Data.DataTable
                 Dim l_dtt_ot As System.Data.DataTable = capadatos.samm_datos.doc_documento_ot.f_dttdoc_documento_otes("id in (select [id_documento.ot] from ort_programacion where id_usuario=" & f_int_usuarioActual() & ") and doc_documento_ot_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CER' and doc_documento_ot_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CAN'", "", "doc_documento_ot_id_documento as id_documento", f_str_empresaActual("doc_documento"))
-                Dim l_int_sololasOT As String = samm_logica.Miscelanea.f_str_campoToComas(l_dtt_ot, "id_documento", ",")
+                Dim l_str_sololasOT As String = samm_logica.Miscelanea.f_str_campoToComas(l_dtt_ot, "id_documento", ",")
                 l_dtt_sols = capadatos.samm_datos.doc_documento_solicitud.f_dttdoc_documento_solicitudes("doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CER' and doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CAN'" & _
                    "and doc_documento_solicitud_id_tercero_cliente in (select id_tercero from ter_contacto where ter_contacto.active=1 and id_usuario=" & f_int_usuarioActual() & ")" & _
-                   " and id in (" & IIf(l_int_sololasOT = "", "0", l_int_sololasOT) & ") ", "fechaModificacion desc", "id as [id],doc_documento_solicitud_prefijo as [prefijo]," & _
+                   " and id in (" & IIf(l_str_sololasOT = "", "0", l_str_sololasOT) & ") ", "fechaModificacion desc", "id as [id],doc_documento_solicitud_prefijo as [prefijo]," & _
                "(select top 1 prefijo + ' - ' + convert(varchar,documento_numero) from [doc_documento] inner join [doc_documento.ot] on doc_documento.id=[doc_documento.ot].id where id_documento=view_doc_documento_solicitud.id) as [prefijo_OT]," & _
                "(select top 1 doc_documento.id from [doc_documento] inner join [doc_documento.ot] on doc_documento.id=[doc_documento.ot].id where id_documento=view_doc_documento_solicitud.id) as [id_OT]," & _
                "doc_documento_solicitud_documento_numero as [numero],doc_documento_solicitud_ter_tercero_cliente_tercero as Cliente,equ_equipo_equipo as Equipo", f_str_empresaActual("doc_documento.solicitud"))
                 If l_dtt_sols.Rows.Count > 0 Then
                     .DataSource = l_dtt_sols
                 Else
-                    .DataSource = capadatos.samm_datos.doc_documento_solicitud.f_dttdoc_documento_solicitudes("doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CER' and doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CAN' and id in (" & IIf(l_int_sololasOT = "", "0", l_int_sololasOT) & ") ", "fechaModificacion desc", "id as [id],doc_documento_solicitud_prefijo as [prefijo]," & _
+                    .DataSource = capadatos.samm_datos.doc_documento_solicitud.f_dttdoc_documento_solicitudes("doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CER' and doc_documento_solicitud_doc_estadoTipodocumento_estadotipodocumento_codigo<>'CAN' and id in (" & IIf(l_str_sololasOT = "", "0", l_str_sololasOT) & ") ", "fechaModificacion desc", "id as [id],doc_documento_solicitud_prefijo as [prefijo]," & _
                 "(select top 1 prefijo + ' - ' + convert(varchar,documento_numero) from [doc_documento] inner join [doc_documento.ot] on doc_documento.id=[doc_documento.ot].id where id_documento=view_doc_documento_solicitud.id) as [prefijo_OT]," & _
                 "(select top 1 doc_documento.id from [doc_documento] inner join [doc_documento.ot] on doc_documento.id=[doc_documento.ot].id where id_documento=view_doc_documento_solicitud.id) as [id_OT]," & _
                 "doc_documento_solicitud_documento_numero as [numero],doc_documento_solicitud_ter_tercero_cliente_tercero as Cliente,equ_equipo_equipo as Equipo", f_str_empresaActual("doc_documento.solicitud"))

@@ -39,7 +39,6 @@ Partial Public Class mob_app_programacionXdia
         Dim l_int_idot As Integer = 0
         Dim l_dtr_fila As System.Data.DataRow
         Dim l_dtr_aux As System.Data.DataRow
-        Dim l_str_filter As String = ""
         Dim l_dtt_progs As System.Data.DataTable = capadatos.samm_datos.ort_programacion.f_dttort_programaciones(f_str_filtroTec & " and doc_documento_ot_id_estadoTipodocumento in " & f_str_filtro() & " and id_tipoProgramacion=" & 3 & IIf(t_dat_fecha.Year = 1900, "", " and desde_fh>=" & Quavavan.f_str_fechaBD(t_dat_fecha)) & IIf(t_dat_fecha.Year = 1900, "", " and desde_fh<=" & Quavavan.f_str_fechaBD(t_dat_fecha.AddDays(1))), "id_usuario,[id_documento.ot],desde_fh", "id,id_usuario,seg_usuario_nombre as nombre,seg_usuario_id_cargo as id_cargo,desde_fh,duracion,comentario," & _
         "[id_documento.ot] as id_ot," & _
         "doc_documento_ot_prefijo + '-' + convert(varchar,doc_documento_ot_documento_numero) as prefijo," & _
@@ -51,9 +50,6 @@ Partial Public Class mob_app_programacionXdia
         l_dtt_progs.Columns.Add(New Data.DataColumn("equipo"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("tercero"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("cargo"))
-        i = 0
-        l_int_idact = 0
-        l_int_idot = 0
         While i < l_dtt_progs.Rows.Count
             l_dtr_fila = l_dtt_progs.Rows(i)
             If l_int_idact <> l_dtr_fila("id_usuario") Then
@@ -125,7 +121,6 @@ Partial Public Class mob_app_programacionXdia
         l_dtt_progs.Columns.Add(New Data.DataColumn("fin"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("equipo"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("tercero"))
-        i = 0
         Dim l_int_idot As Integer = 0
         While i < l_dtt_progs.Rows.Count
 
@@ -166,8 +161,6 @@ Partial Public Class mob_app_programacionXdia
         Dim l_dtt_progs As System.Data.DataTable = capadatos.samm_datos.ort_programacion.f_dttort_programaciones("id_usuario=" & f_int_usuarioActual() & " and id_tipoProgramacion=" & 2 & IIf(l_dat_fecha.Year = 1900, "", " and desde_fh>=" & Quavavan.f_str_fechaBD(l_dat_fecha)) & IIf(l_dat_fecha.Year = 1900, "", " and desde_fh<=" & Quavavan.f_str_fechaBD(l_dat_fecha.AddDays(1))), "desde_fh", "id,desde_fh,duracion,programacion as motivo,comentario as notas", f_str_empresaActual("ort_programacion"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("ini"))
         l_dtt_progs.Columns.Add(New Data.DataColumn("fin"))
-        i = 0
-        Dim l_int_idot As Integer = 0
         While i < l_dtt_progs.Rows.Count
             l_dtr_aux = l_dtt_progs.Rows(i)
             l_dtr_aux("ini") = Format(l_dtt_progs.Rows(i)("desde_fh"), "HH:mm")

@@ -173,8 +173,6 @@ Partial Public Class mob_app_reportes
                         End If
                     Next
                 Next
-
-                l_dtt_fallas = Nothing
             End If
         End If
 

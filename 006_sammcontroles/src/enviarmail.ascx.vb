@@ -1,5 +1,4 @@
 Imports capadatos.samm_datos
-Imports System.IO.File
 
 Partial Class controles_general_enviarmail
     Inherits samm_logica.Componente
